@@ -18,7 +18,7 @@ Public Class Enums
     End Enum
 
     ''' <summary>
-    ''' Item/Module type, applies to DSLL and DSLL-Studnet product
+    ''' Item/Module type, applies to DSLL and DSLL-Student product
     ''' </summary>
     <Flags()> _
     Public Enum ModuleTypesDSLL
