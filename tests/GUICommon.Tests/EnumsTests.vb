@@ -1,6 +1,6 @@
 Public Class EnumsTests
 
-    ' The jobs: what a client reads from the library.
+    ' What a client reads from the library.
 
     <Fact>
     Public Sub RegularActivityLocksAllButSidetoneVolumeAndMessage()
@@ -78,7 +78,7 @@ Public Class EnumsTests
         Assert.Equal({"key1", "key2", "key3"}, properties("Pictures/Data").Split(PropertyNames.DRMStates.ContentKeyListSeparator))
     End Sub
 
-    ' The rules the jobs rest on.
+    ' The rules those values rest on.
 
     <Fact>
     Public Sub EveryPlayerLockFlagLiesInsideAll()
